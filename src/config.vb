@@ -8,12 +8,12 @@ Public Class config
     Shared table As DataTable = New DataTable("config")
     Shared ps As String = Application.StartupPath & "\config.db"
     Public Shared Sub init_()
-        If File.Exists(ps) Then Table.ReadXml(ps)
-        If Table.Columns.Count = 0 Then
+        If File.Exists(ps) Then table.ReadXml(ps)
+        If table.Columns.Count = 0 Then
             table.Columns.Add("name")
             table.Columns.Add("value")
             ' Rows.Find needs this primary key on name.
-            Table.PrimaryKey = {table.Columns("name")}
+            table.PrimaryKey = {table.Columns("name")}
         End If
     End Sub
     Public Shared Property Item(ByVal name As String, Optional ByVal def As Object = "") As String
@@ -26,7 +26,7 @@ Public Class config
         Set(val As String)
             Dim r As DataRow = table.Rows.Find(name)
             If r Is Nothing Then
-                Table.Rows.Add(name, val)
+                table.Rows.Add(name, val)
             Else
                 r("value") = val
             End If
